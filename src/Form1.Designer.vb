@@ -96,6 +96,7 @@ Partial Class Form1
         Me.ClientSize = New System.Drawing.Size(292, 272)
         Me.Controls.Add(Me.Label1)
         Me.Name = "Form1"
+        Me.ShowInTaskbar = False
         Me.Text = "hdTempLogger"
         Me.WindowState = System.Windows.Forms.FormWindowState.Minimized
         Me.ctx.ResumeLayout(False)

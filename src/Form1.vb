@@ -27,7 +27,6 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.ShowInTaskbar = False
         If My.Application.CommandLineArgs.Count = 1 Then
             selecteddrive = My.Application.CommandLineArgs(0)
         Else
