@@ -15,7 +15,7 @@ Public Class Form1
 
 
     Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-
+        NotifyIcon1.Dispose()
     End Sub
 
     ''' <summary>
