@@ -18,7 +18,6 @@ Public Class frm_SMART
         Dim raw As Long
         Dim VendorSpecific() As Byte
 
-        ListView1.Items.Clear()
         TempDrive = 0
         ' Drive N is the N-th instance returned, as in Form1.GetCurrentDriveTemperature.
         For Each objManagementObject As ManagementObject In objObjectSearcher.Get
