@@ -114,6 +114,8 @@ Public Class Form1
             TempDrive = TempDrive + 1
 
         Next
+        objManagementObjectCollection.Dispose()
+        objObjectSearcher.Dispose()
 
         TempString = TempString.TrimEnd(";"c)
 
@@ -157,7 +159,12 @@ Public Class Form1
 
         small2 = System.Drawing.Icon.FromHandle(newBitmap.GetHicon())
         NotifyIcon1.Icon = small2
+        DestroyIcon(small2.Handle)
         small2.Dispose()
+        graphic.Dispose()
+        myFont.Dispose()
+        objBrush.Dispose()
+        newBitmap.Dispose()
 
         '-----------------------------------------------------------
 

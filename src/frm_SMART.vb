@@ -20,7 +20,8 @@ Public Class frm_SMART
 
         TempDrive = 0
         ' Drive N is the N-th instance returned, as in Form1.GetCurrentDriveTemperature.
-        For Each objManagementObject As ManagementObject In objObjectSearcher.Get
+        Dim objManagementObjectCollection As ManagementObjectCollection = objObjectSearcher.Get
+        For Each objManagementObject As ManagementObject In objManagementObjectCollection
             If TempDrive = Form1.selecteddrive Then
                 VendorSpecific = objManagementObject("VendorSpecific")
                 j = 2
@@ -38,5 +39,7 @@ Public Class frm_SMART
             End If
             TempDrive = TempDrive + 1
         Next
+        objManagementObjectCollection.Dispose()
+        objObjectSearcher.Dispose()
     End Sub
 End Class

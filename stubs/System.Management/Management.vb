@@ -40,6 +40,10 @@ Public Class ManagementObjectSearcher
         Array.Sort(instances, StringComparer.Ordinal)
         Return New ManagementObjectCollection(Array.ConvertAll(instances, Function(folder) New ManagementObject(folder)))
     End Function
+
+    ' The stand-in holds nothing open, so there is nothing to release.
+    Public Sub Dispose()
+    End Sub
 End Class
 
 Public Class ManagementObjectCollection
@@ -54,6 +58,9 @@ Public Class ManagementObjectCollection
     Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
         Return objects.GetEnumerator()
     End Function
+
+    Public Sub Dispose()
+    End Sub
 End Class
 
 Public Class ManagementObject
