@@ -56,7 +56,8 @@ Public Class frm_Chart
         stunde = DateAdd(DateInterval.Hour, 1, stunde)
         For i = DateDiff(DateInterval.Minute, mintime, stunde) To minutes Step 60
             x = CInt((640 * i) / minutes)
-            Dim t As String = DateAdd(DateInterval.Minute, i + 1, mintime).ToShortTimeString
+            Dim t As String = stunde.ToShortTimeString
+            stunde = DateAdd(DateInterval.Hour, 1, stunde)
             g.DrawLine(Pens.Gray, x, 0, x, 480)
             g.DrawString(t, f, Brushes.Black, New Point(x, 480 - f.Height - 2))
         Next
@@ -77,6 +78,8 @@ Public Class frm_Chart
 
             g.DrawLine(myPen, x1, y1, x2, y2)
         Next
+        myPen.Dispose()
+        f.Dispose()
     End Sub
 
     Private Sub ReadData()
@@ -87,21 +90,23 @@ Public Class frm_Chart
         Dim templine() As String
         Dim i = 0
 
-        Do
-            tempstring = I1.ReadLine()
-            If tempstring IsNot Nothing Then
-                ' Each line holds a date and an integer temperature separated by a semicolon.
-                templine = tempstring.Split(";")
-                If i > a.GetUpperBound(0) Then
-                    ReDim Preserve a(a.GetUpperBound(0) + 1000)
+        Try
+            Do
+                tempstring = I1.ReadLine()
+                If tempstring IsNot Nothing Then
+                    ' Each line holds a date and an integer temperature separated by a semicolon.
+                    templine = tempstring.Split(";")
+                    If i > a.GetUpperBound(0) Then
+                        ReDim Preserve a(a.GetUpperBound(0) + 1000)
+                    End If
+                    a(i).d = templine(0)
+                    a(i).t = templine(1)
+                    i = i + 1
                 End If
-                a(i).d = templine(0)
-                a(i).t = templine(1)
-                i = i + 1
-            End If
-        Loop Until tempstring Is Nothing
-
-        I1.Close()
+            Loop Until tempstring Is Nothing
+        Finally
+            I1.Close()
+        End Try
 
         maxa = i
         maxtemp = 0
