@@ -85,7 +85,6 @@ Public Class Form1
         Dim i As Integer, TempDrive As Integer, TempTemperature As Integer, j As Integer
         Dim objManagementObject As ManagementObject
         Dim VendorSpecific() As Byte
-        Dim TempString As String = ""
         TempTemperature = 0
         TempDrive = 0
         ' TempDrive counts instances in enumeration order, so drive N is the N-th instance
@@ -103,7 +102,6 @@ Public Class Form1
                     ' selecteddrive may be the command-line string, so this compares by late
                     ' binding, where "1" equals 1.
                     If TempDrive = selecteddrive Then TempTemperature = i
-                    TempString = TempString & i.ToString() & ";"
                     Exit Do
                 End If
                 j = j + 12
@@ -116,8 +114,6 @@ Public Class Form1
         Next
         objManagementObjectCollection.Dispose()
         objObjectSearcher.Dispose()
-
-        TempString = TempString.TrimEnd(";"c)
 
         GetCurrentDriveTemperature = TempTemperature
 
